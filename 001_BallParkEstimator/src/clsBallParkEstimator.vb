@@ -110,7 +110,7 @@ Public Class clsBallParkEstimator
             encryptionTmp.Decrypt(strPath & "ConversionList.xsd")
             ds_ConversionList.ReadXml(strPath & "ConversionList.xml")
             Dim dtEstimator As DataTable = CreateEstimator("tempDataTableEstimator")
-            encryptionTmp.Encrypt(vstrPath & "DeckProperties.xml")
+            encryptionTmp.Decrypt(vstrPath & "DeckProperties.xml")
             encryptionTmp.Decrypt(vstrPath & "JoistProperties.xml")
             encryptionTmp.Decrypt(vstrPath & "ReferenceList.xsd")
             encryptionTmp.Decrypt(vstrPath & "DeckProperties.xsd")
@@ -203,7 +203,7 @@ Public Class clsBallParkEstimator
             MsgBox("Application Error - " & ex.Message, MsgBoxStyle.OkOnly)
         Finally
             encryptionTmp.Encrypt(vstrPath & "ConversionList.xml")
-            encryptionTmp.Decrypt(vstrPath & "DeckProperties.xml")
+            encryptionTmp.Encrypt(vstrPath & "DeckProperties.xml")
             encryptionTmp.Encrypt(vstrPath & "JoistProperties.xml")
             encryptionTmp.Encrypt(vstrPath & "ProductMaster.xsd")
             encryptionTmp.Encrypt(vstrPath & "ConversionList.xsd")

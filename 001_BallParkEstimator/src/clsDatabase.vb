@@ -21,7 +21,7 @@ Public Class clsDatabase
         Dim col As DataColumn
         Dim dt As DataTable
         Dim dr As DataRow
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
 
         Try
             ' The data file and its schema are both decrypted before reading and encrypted again
@@ -100,7 +100,7 @@ Public Class clsDatabase
         Dim dsTable As New DataSet
         Dim iCtr As Integer
         Dim Flag As Integer = 0
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
 
         Try
 
@@ -208,7 +208,7 @@ Public Class clsDatabase
 
         Dim dsTable As DataSet = New DataSet()
         Dim ID As Integer
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
 
         Try
             objEncryption.Decrypt(vstrFilename)
@@ -244,7 +244,7 @@ Public Class clsDatabase
         'Purpose:   This function deletes a record from a DB
 
         Dim ds As DataSet = New DataSet()
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
 
         Try
             objEncryption.Decrypt(vstrFilename)
@@ -282,7 +282,7 @@ Public Class clsDatabase
 
         Dim dsTable As DataSet = New DataSet()
         Dim iCtr As Integer
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
 
         Try
             objEncryption.Decrypt(vstrFilename)
@@ -743,7 +743,7 @@ Public Class clsDatabase
 
         Dim dbService As New clsDatabase
 
-        Dim objEncryption As New clsEncryption
+        Dim objEncryption As New Encryption.clsEncryption
         Dim blnResult As Boolean
 
         Try
