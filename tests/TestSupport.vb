@@ -1,5 +1,8 @@
 Imports System.Reflection
 
+' The forms share mstrPath, the open forms and the message boxes: one test at a time.
+<Assembly: CollectionBehavior(DisableTestParallelization:=True)>
+
 ''' <summary>
 ''' Shared by the tests: a temp copy of the shipped data, and an answerer for the message boxes
 ''' that the program's paths end in, which would otherwise block a test under Xvfb.

@@ -591,7 +591,7 @@ Partial Class frmBallPark
         Me.Label2.Name = "Label2"
         Me.Label2.Size = New System.Drawing.Size(371, 18)
         Me.Label2.TabIndex = 25
-        Me.Label2.Text = "23/32""    bribeLio Edge Gold Panel      "
+        Me.Label2.Text = "7/8""    bribeLio Edge Gold Panel  l"
         Me.Label2.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label1
@@ -603,7 +603,7 @@ Partial Class frmBallPark
         Me.Label1.Name = "Label1"
         Me.Label1.Size = New System.Drawing.Size(378, 18)
         Me.Label1.TabIndex = 24
-        Me.Label1.Text = "7/8""    bribeLio Edge Gold Panel  l"
+        Me.Label1.Text = "23/32""    bribeLio Edge Gold Panel      "
         Me.Label1.TextAlign = System.Drawing.ContentAlignment.MiddleLeft
         '
         'Label_ClearScreen3
@@ -775,6 +775,7 @@ Partial Class frmBallPark
         Me.tabBallPark.Controls.Add(Me.TabPage1)
         Me.tabBallPark.Controls.Add(Me.TabPage2)
         Me.tabBallPark.Controls.Add(Me.TabPage3)
+        Me.tabBallPark.Controls.Add(Me.TabPage4)
         Me.tabBallPark.Font = New System.Drawing.Font("Microsoft Sans Serif", 8.25!, System.Drawing.FontStyle.Regular, System.Drawing.GraphicsUnit.Point, CType(0, Byte))
         Me.tabBallPark.ItemSize = New System.Drawing.Size(49, 18)
         Me.tabBallPark.Location = New System.Drawing.Point(4, 99)

@@ -85,7 +85,7 @@ Partial Public Class frmBallPark
             clsEnc.Decrypt(mstrPath & "SpanList.xsd")
             objBallPark.FillCombo(1, 0, mstrPath & "SpanList.xml", cboSpan, "", False, objrdr1)
             objBallPark.FillCombo(1, 2, mstrPath & "ReferenceList.xml", cboType, "Reference='Sheathing'", False, objrdr1)
-            objBallPark.FillCombo(1, 2, mstrPath & "ReferenceList.xml", cboThickness, "Reference='Thickness'", False, objrdr1)
+            objBallPark.FillCombo(1, 2, mstrPath & "ReferenceList.xml", cboThickness, "Reference='Thickness'", False, BallParkEstimator.XMLReaderUtil.GetReferenceXMLReaderFromResource)
 
             'Set the Flag when the Form loads.
             blnProRatingFlag = True
@@ -761,7 +761,7 @@ ByVal thickness As String) As Integer
     ''' CheckedChanged fires on both checking and unchecking, so the flags reset whichever way the
     ''' span type changes. The picture swap happens only when checked.
     ''' </summary>
-    Private Sub optSimple_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSimple.CheckedChanged
+    Private Sub optSimple_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optSimple.CheckedChanged, optContinuous.CheckedChanged
 
         Try
             If optSimple.Checked Then
@@ -787,7 +787,7 @@ ByVal thickness As String) As Integer
         End Try
     End Sub
 
-    Private Sub optContinuous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optContinuous.Click
+    Private Sub optContinuous_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optContinuous.Click, optSimple.Click
 
         ' Handles Click rather than CheckedChanged, so it runs when the button is clicked, not
         ' when its state changes in code. The flag reset on a span type change is also covered by
@@ -801,7 +801,7 @@ ByVal thickness As String) As Integer
         blnComparisonFlag = False
         blnSubStituteFlag = False
     End Sub
-    Private Sub cboDepth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDepth.SelectedIndexChanged
+    Private Sub cboDepth_SelectedIndexChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles cboDepth.SelectedIndexChanged, cboSpacing.SelectedIndexChanged
 
         Label_Data1.Visible = False
         If cboDepth.Text = "" Then Exit Sub
@@ -858,8 +858,8 @@ ByVal thickness As String) As Integer
     ''' Switching load raises both this handler and optLoad2_CheckedChanged; resetting the flags
     ''' twice is harmless.
     ''' </summary>
-    Private Sub optLoad1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLoad1.CheckedChanged
-        'Reset the grids' flags when the load type changes.
+    Private Sub optLoad1_CheckedChanged(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles optLoad1.CheckedChanged, optDeck1.CheckedChanged, RadioButton_Ceiling.CheckedChanged, RadioButton_Strapping.CheckedChanged, RadioButton_CeilingStrapping_None.CheckedChanged, cboThickness.SelectedIndexChanged
+        'Reset the grids' flags when the load type or another input changes.
         blnEstimatorFlag = False
         blnComparisonFlag = False
         blnSubStituteFlag = False
