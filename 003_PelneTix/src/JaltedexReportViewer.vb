@@ -32,6 +32,15 @@ Public Class JaltedexReportViewer
         save.Id = 5001
         save.Visible = True
         Me.ReportViewer.Toolbar.Tools.Insert(3, save)
+        Dim email As New DataDynamics.ActiveReports.Toolbar.Button
+        email.Caption = "E-mail..."
+        email.ToolTip = "Export report to PDF for e-mail"
+        email.ImageIndex = Me.ReportViewer.Toolbar.Images.Images.Count - 1
+        email.ButtonStyle = DataDynamics.ActiveReports.Toolbar.ButtonStyle.TextAndIcon
+        ' This Id must match the Case 5002 branch in ReportViewer_ToolClick.
+        email.Id = 5002
+        email.Visible = True
+        Me.ReportViewer.Toolbar.Tools.Insert(4, email)
 
         ' Must be set before loadReport, which passes it to EstimatorReport2.
         _reportdata = dataobject

@@ -192,7 +192,7 @@ Partial Public Class frmBallPark
                 Me.Cursor = Cursors.WaitCursor
                 ' The viewer is shown modeless, so this handler returns while it stays open. Each
                 ' print opens another viewer built from its own DataSet.
-                Dim rptDisplay As New ComparisReportViewer(ds)
+                Dim rptDisplay As New JaltedexReportViewer(ds)
                 rptDisplay.Show()
                 Me.Cursor = Cursors.Default
 
