@@ -82,7 +82,10 @@ Public Class ProgramTests
     Public Sub RemovingTheRegistrationClosesTheProgram()
         Dim main As New frmMain
         Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK,
-            Sub() WhileShown(Of frmAuthenticate)(Sub(f) Register(f, "KILLBALLPARKAUTHORIZATION"), AddressOf main.mnuRegistration.PerformClick))
+            Sub() WhileShown(Of frmAuthenticate)(Sub(f)
+                                                     f.TextBox_AuthorizationCode.Text = "KILLBALLPARKAUTHORIZATION"
+                                                     f.Button_Authorize.PerformClick()
+                                                 End Sub, AddressOf main.mnuRegistration.PerformClick))
         Assert.Equal("Do you wish to Remove Registration Code ?", boxes(0))
         Assert.StartsWith("Confirmation No.", boxes(1))
         Assert.True(main.IsDisposed)
