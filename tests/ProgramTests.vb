@@ -7,23 +7,17 @@ Public Class ProgramTests
 
     ' Runs action while a timer hands the first shown T to use, then closes it.
     Private Shared Sub WhileShown(Of T As Form)(ByVal use As Action(Of T), ByVal action As Action)
-        Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If TypeOf f Is T AndAlso f.Visible Then
-                                           timer.Stop()
-                                           use(CType(f, T))
-                                           f.Close()
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
-        timer.Start()
-        Try
-            action()
-        Finally
-            timer.Dispose()
-        End Try
+        Dim done As Boolean = False
+        WhileTicking(Sub()
+                         For Each f As Form In Application.OpenForms
+                             If Not done AndAlso TypeOf f Is T AndAlso f.Visible Then
+                                 done = True
+                                 use(CType(f, T))
+                                 f.Close()
+                                 Exit For
+                             End If
+                         Next
+                     End Sub, action)
     End Sub
 
     Private Shared Function Register(ByVal auth As frmAuthenticate, ByVal code As String, Optional ByVal answer As DialogResult = DialogResult.OK) As List(Of String)

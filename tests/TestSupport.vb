@@ -32,17 +32,23 @@ Public Module TestSupport
     Public Function AnswerBoxes(ByVal answer As DialogResult, ByVal action As Action) As List(Of String)
         Dim shown As New List(Of String)
         Dim seen As New HashSet(Of Form)
+        WhileTicking(Sub()
+                         For Each f As Form In Application.OpenForms
+                             If f.GetType.Name = "MessageBoxForm" AndAlso seen.Add(f) Then
+                                 Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
+                                 shown.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
+                                 f.DialogResult = answer
+                                 Exit For
+                             End If
+                         Next
+                     End Sub, action)
+        Return shown
+    End Function
+
+    ''' <summary>Runs action on this thread while a timer calls tick every 50 ms.</summary>
+    Public Sub WhileTicking(ByVal tick As Action, ByVal action As Action)
         Dim timer As New Timer With {.Interval = 50}
-        AddHandler timer.Tick, Sub()
-                                   For Each f As Form In Application.OpenForms
-                                       If f.GetType.Name = "MessageBoxForm" AndAlso seen.Add(f) Then
-                                           Dim text As FieldInfo = f.GetType.GetField("msgbox_text", BindingFlags.NonPublic Or BindingFlags.Instance)
-                                           shown.Add(If(text Is Nothing, f.Text, CStr(text.GetValue(f))))
-                                           f.DialogResult = answer
-                                           Exit For
-                                       End If
-                                   Next
-                               End Sub
+        AddHandler timer.Tick, Sub() tick()
         timer.Start()
         Try
             action()
@@ -50,7 +56,6 @@ Public Module TestSupport
             timer.Stop()
             timer.Dispose()
         End Try
-        Return shown
-    End Function
+    End Sub
 
 End Module
