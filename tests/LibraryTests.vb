@@ -48,6 +48,7 @@ Public Class LibraryTests
         Assert.True(v.CheckAlphabets("a"c))
         Assert.True(v.CheckAlphabets(" "c))
         Assert.False(v.CheckAlphabets("5"c))
+        Assert.False(v.CheckAlphabets("{"c)) ' above "z"
         Dim box As New TextBox With {.Text = "12"}
         Assert.True(v.CheckNumericDecimal("."c, box))
         Assert.False(v.CheckNumericDecimal("x"c, box))
@@ -79,7 +80,7 @@ Public Class LibraryTests
         Dim refs As New DataSet
         refs.ReadXml(XMLReaderUtil.GetReferenceXMLReaderFromResource)
         refs.WriteXml(file)
-        db.ProcessReference(file, {"Spacing", "9", "32""", "32"})
+        Assert.True(db.ProcessReference(file, {"Spacing", "9", "32""", "32"}))
         Assert.Equal("32""", db.GetData("ID='9'", file, "RefItem").Tables(0).Rows(0)("Value"))
         Dim shown As List(Of String) = AnswerBoxes(DialogResult.OK, Sub() db.ProcessReference(file, {"Spacing", "9", "48""", "48"}))
         Assert.Equal({"Duplicate Record"}, shown)
@@ -99,8 +100,9 @@ Public Class LibraryTests
         Assert.Equal("", row210("24R"))
         Assert.Equal("", row210("24C"))
         Dim row110 As DataRow = grid.Select("Product='9 1/2"" TJI 110'")(0)
-        Assert.EndsWith(" **", CStr(row110("16R")))
-        Assert.Equal("", row110("19.2R"))
+        ' 14'-6" is 14.5 ft: not under 9 1/2" TJI 110's L/480 limit at 12" nor its vibration limit at 16", both 14.5.
+        Assert.EndsWith(" **", CStr(row110("12R")))
+        Assert.Equal("", row110("16R"))
         Dim row560 As DataRow = grid.Select("Product='16"" TJI 560'")(0)
         Assert.True(CInt(row560("16R")) > CInt(row210("16R")))
         Assert.True(IO.File.ReadAllBytes(folder & "DeckProperties.xml")(0) >= 123) ' scrambled again afterwards

@@ -54,7 +54,7 @@ Public Class clsValidate
     Public Function CheckAlphabets(ByVal AscVal As Char) As Boolean
         Dim flg As Boolean
         flg = True
-        If Asc(AscVal) < 65 Or (Asc(AscVal) > 90 And Asc(AscVal) < 97) Or (Asc(AscVal) > 122 And Asc(AscVal) = 8) Then
+        If Asc(AscVal) < 65 Or (Asc(AscVal) > 90 And Asc(AscVal) < 97) Or Asc(AscVal) > 122 Then
             If Asc(AscVal) = 8 Or Asc(AscVal) = 32 Then
                 flg = True
             Else

@@ -654,7 +654,7 @@ Public Class clsBallParkEstimator
             Dim strarr() As String
             strarr = Split(str1, "-")
             strFirstNum = Trim(strarr(0))
-            tmpStr = Trim(strarr(1))
+            tmpStr = Trim(strarr(1)).Replace("""", "")
             firstNum = ConvertFootInchValueX(strFirstNum) + ConvertFootInchValueX(tmpStr) / 12
         Else
             firstNum = ConvertFootInchValueX(strFirstNum)

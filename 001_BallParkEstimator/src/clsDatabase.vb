@@ -314,7 +314,7 @@ Public Class clsDatabase
                 dsTable.Clear()
                 objEncryption = Nothing
                 dsTable = Nothing
-
+                Return True
             End If
 
         Catch ex As Exception
