@@ -36,9 +36,24 @@ Public Class PrintTests
 
     <Fact>
     Public Sub PrintFromEstimator_ViewerShowsTheEstimate_AndEmailButtonWritesItsPdf()
-        Dim screen As New frmBallPark
+        ' Behind the licence check: the main window shows without it, the estimator as its child.
+        Dim main As New frmMain
+        RemoveHandler main.Shown, [Delegate].CreateDelegate(GetType(EventHandler), main, "frmMain_Shown")
+        main.Show()
+        Dim screen As New frmBallPark With {.MdiParent = main}
         screen.Show()
+        ' The File menu as the main window shows it, opened as a user opens it.
+        Dim shownFile As MenuItem = screen.MergedMenu.MenuItems(0)
+        Dim shownPrint As MenuItem = Nothing
+        For Each item As MenuItem In shownFile.MenuItems
+            If item.Text = screen.PrintmenuItem.Text Then shownPrint = item
+        Next
+        Dim openFile As Action = Sub() GetType(MenuItem).GetMethod("OnPopup", Reflection.BindingFlags.NonPublic Or Reflection.BindingFlags.Instance).Invoke(shownFile, {EventArgs.Empty})
+        openFile()
+        Assert.False(shownPrint.Enabled) ' General tab
         screen.tabBallPark.SelectedIndex = 2
+        openFile()
+        Assert.True(shownPrint.Enabled)
         screen.cboDepth.SelectedIndex = screen.cboDepth.FindString("14"" TJI 360")
         screen.cboSpacing.SelectedIndex = screen.cboSpacing.FindString("16""")
         ' The customer dialog is answered OK with a comment as soon as it shows.
@@ -53,7 +68,7 @@ Public Class PrintTests
                                     Next
                                 End Sub
         answer.Start()
-        screen.PrintmenuItem.PerformClick()
+        shownPrint.PerformClick()
         answer.Stop()
 
         Dim viewer As JaltedexReportViewer = Nothing
@@ -79,7 +94,7 @@ Public Class PrintTests
         Assert.Contains("Deliver on Monday", written)
         Assert.Contains(CStr(estimate.Rows(0)("Product")), written)
         viewer.Close()
-        screen.Close()
+        main.Close()
     End Sub
 
     <Fact>
