@@ -125,12 +125,17 @@ Public Class EstimatorScreenTests
         Choose(screen.cboSpan, "16'-0""")
         screen.tabBallPark.SelectedIndex = 3
         Choose(screen.cboSubDepth, "11 7/8"" TJI 210")
+        Choose(screen.cboSubSpacing, "16""")
         Choose(screen.cboSubSpacing, "19.2""")
 
         Assert.Equal("", screen.txtTjPro.Text)
         Assert.Equal(0, CType(screen.dgPPlus1.DataSource, DataTable).Rows.Count)
         Assert.Equal(0, CType(screen.dgPPlus2.DataSource, DataTable).Rows.Count)
         Assert.True(screen.Label_Data2.Visible And screen.Label_Data3.Visible)
+        ' Under Mono, entering a grid that has shown rows and now has none must not throw.
+        screen.dgPPlus1.Focus()
+        screen.dgPPlus2.Focus()
+        screen.cboSubDepth.Focus()
     End Sub
 
     <Fact>

@@ -108,7 +108,9 @@ Partial Public Class frmBallPark
 
     ''' <summary>
     ''' The chosen product on the 23/32" and 7/8" substitution panels, a row per spacing where
-    ''' either rates it. The print code reads the columns by position.
+    ''' either rates it. The print code reads the columns by position. Under Mono a click on a
+    ''' grid bound to an empty table that allows new rows, or to Nothing once it has shown rows,
+    ''' ends the program, so the result allows no new rows.
     ''' </summary>
     Private Sub FillComparisionGrid()
         Dim dtComparison As New DataTable("Comparison")
@@ -146,6 +148,7 @@ Partial Public Class frmBallPark
             Next
         End If
 
+        dtComparison.DefaultView.AllowNew = False
         dgFSComparison.DataSource = dtComparison
         Label_Data1.Visible = (dtComparison.Rows.Count = 0)
     End Sub
@@ -157,7 +160,8 @@ Partial Public Class frmBallPark
 
     ''' <summary>
     ''' The systems whose rating reaches the chosen product's rating (txtTjPro), cheapest first;
-    ''' none when the chosen product has no rating at that spacing.
+    ''' none when the chosen product has no rating at that spacing. The result allows no new rows
+    ''' (see FillComparisionGrid).
     ''' </summary>
     Private Function SelectSubstitutionRows(ByVal dtSubstitution As DataTable, ByVal lblNoData As Label) As DataTable
         Dim dtResult As New DataTable("Substitution")
@@ -172,6 +176,7 @@ Partial Public Class frmBallPark
             End If
         End If
         lblNoData.Visible = (dtResult.Rows.Count = 0)
+        dtResult.DefaultView.AllowNew = False
         Return dtResult
     End Function
 
