@@ -118,6 +118,14 @@ Public Class EstimatorScreenTests
             Next
         Next
         Assert.False(screen.Label_Data2.Visible Or screen.Label_Data3.Visible)
+
+        ' Another span clears the panels; under Mono entering a cleared grid must not throw.
+        screen.tabBallPark.SelectedIndex = 0
+        Choose(screen.cboSpan, "14'-6""")
+        screen.tabBallPark.SelectedIndex = 3
+        Assert.Equal(0, CType(screen.dgPPlus1.DataSource, DataTable).Rows.Count)
+        screen.dgPPlus1.Focus()
+        screen.cboSubDepth.Focus()
     End Sub
 
     <Fact>
@@ -146,7 +154,7 @@ Public Class EstimatorScreenTests
         Assert.Equal(1, boxes.Count)
         Assert.StartsWith("Please enter Span Length information first", boxes(0))
         Assert.Equal(0, screen.tabBallPark.SelectedIndex)
-        Assert.Null(screen.dgSpan.DataSource)
+        Assert.Equal(0, CType(screen.dgSpan.DataSource, DataTable).Rows.Count)
     End Sub
 
     <Fact>

@@ -569,7 +569,7 @@ ByVal thickness As String) As Integer
                     'An addition condition added to fetch the base Datatable
                     If dtEstimator.Rows.Count <= 1 Then
                         TabPage3.Enabled = False
-                        dgFSComparison.DataSource = Nothing
+                        dgFSComparison.DataSource = EmptyGridTable()
                         dgFSComparison.Refresh()
                     Else
                         TabPage3.Enabled = True
@@ -603,7 +603,7 @@ ByVal thickness As String) As Integer
                             Me.Cursor = Cursors.Default
                         End If
 
-                        dgFSComparison.DataSource = Nothing
+                        dgFSComparison.DataSource = EmptyGridTable()
                         dgFSComparison.Refresh()
 
                         Dim objBallPark As BallParkEstimator.clsBallParkEstimator = New BallParkEstimator.clsBallParkEstimator
@@ -629,9 +629,9 @@ ByVal thickness As String) As Integer
                     'An addition condition added to fetch the base Datatable
                     If dtEstimator.Rows.Count <= 1 Then
                         TabPage4.Enabled = False
-                        dgPPlus1.DataSource = Nothing
+                        dgPPlus1.DataSource = EmptyGridTable()
                         dgPPlus1.Refresh()
-                        dgPPlus2.DataSource = Nothing
+                        dgPPlus2.DataSource = EmptyGridTable()
                         dgPPlus2.Refresh()
                     Else
                         TabPage4.Enabled = True
@@ -675,9 +675,9 @@ ByVal thickness As String) As Integer
                             End If
                         End If
 
-                        dgPPlus1.DataSource = Nothing
+                        dgPPlus1.DataSource = EmptyGridTable()
                         dgPPlus1.Refresh()
-                        dgPPlus2.DataSource = Nothing
+                        dgPPlus2.DataSource = EmptyGridTable()
                         dgPPlus2.Refresh()
 
                         Dim objBallPark As BallParkEstimator.clsBallParkEstimator = New BallParkEstimator.clsBallParkEstimator
@@ -708,10 +708,10 @@ ByVal thickness As String) As Integer
 
     Public Sub ClearDataGrids(ByVal sType1 As String)
         If sType1 = "ESTIMATOR" Or sType1 = "ALL" Then
-            dgSpan.DataSource = Nothing
+            dgSpan.DataSource = EmptyGridTable()
         End If
         If sType1 = "COMPARISON" Or sType1 = "ALL" Then
-            dgFSComparison.DataSource = Nothing
+            dgFSComparison.DataSource = EmptyGridTable()
             txtTjProRating.Text = ""
             txtSqftPrice.Text = ""
             ' Setting -1 raises cboDepth_SelectedIndexChanged, which stops before refilling when
@@ -720,8 +720,8 @@ ByVal thickness As String) As Integer
             cboSpacing.SelectedIndex = -1
         End If
         If sType1 = "SUBSTITUTION" Or sType1 = "ALL" Then
-            dgPPlus1.DataSource = Nothing
-            dgPPlus2.DataSource = Nothing
+            dgPPlus1.DataSource = EmptyGridTable()
+            dgPPlus2.DataSource = EmptyGridTable()
             txtTjPro.Text = ""
             txtSqft.Text = ""
             ' This raises cboSubDepth_SelectedIndexChanged and the next line raises

@@ -153,6 +153,16 @@ Partial Public Class frmBallPark
         Label_Data1.Visible = (dtComparison.Rows.Count = 0)
     End Sub
 
+    ''' <summary>
+    ''' A new empty table that allows no new rows, for a grid that shows nothing. Under Mono a
+    ''' click on a read-only grid bound to Nothing ends the program (see FillComparisionGrid).
+    ''' </summary>
+    Private Function EmptyGridTable() As DataTable
+        Dim dtEmpty As New DataTable
+        dtEmpty.DefaultView.AllowNew = False
+        Return dtEmpty
+    End Function
+
     Private Sub FillSubstitutionGrid()
         dgPPlus1.DataSource = SelectSubstitutionRows(dtProPerformanceST34, Label_Data2)
         dgPPlus2.DataSource = SelectSubstitutionRows(dtProPerformanceST78, Label_Data3)
