@@ -501,7 +501,6 @@ Partial Class frmBallPark
         'cboSpacing
         '
         Me.cboSpacing.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboSpacing.ItemHeight = 13
         Me.cboSpacing.Location = New System.Drawing.Point(152, 83)
         Me.cboSpacing.MaxDropDownItems = 16
         Me.cboSpacing.Name = "cboSpacing"
@@ -520,7 +519,6 @@ Partial Class frmBallPark
         'cboDepth
         '
         Me.cboDepth.DropDownStyle = System.Windows.Forms.ComboBoxStyle.DropDownList
-        Me.cboDepth.ItemHeight = 13
         Me.cboDepth.Location = New System.Drawing.Point(16, 83)
         Me.cboDepth.MaxDropDownItems = 16
         Me.cboDepth.Name = "cboDepth"
