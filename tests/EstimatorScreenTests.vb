@@ -49,6 +49,9 @@ Public Class EstimatorScreenTests
         Assert.False(screen.PicSpan02.Visible)
         Assert.Equal("10'-0""", screen.lblSpanX.Text)
         Assert.Equal({False, False}, FooterMessages())
+        ' Closing the screen releases it and its controls.
+        screen.Close()
+        Assert.True(screen.dgSpan.IsDisposed)
     End Sub
 
     <Fact>
@@ -149,12 +152,17 @@ Public Class EstimatorScreenTests
     <Fact>
     Public Sub MissingSpan_GivesItsMessage_AndReturnsToGeneral()
         screen.cboSpan.SelectedIndex = -1
-        Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK, Sub() screen.tabBallPark.SelectedIndex = 1)
+        For Each tab As Integer In {1, 2, 3}
+            Dim boxes As List(Of String) = AnswerBoxes(DialogResult.OK, Sub() screen.tabBallPark.SelectedIndex = tab)
 
-        Assert.Equal(1, boxes.Count)
-        Assert.StartsWith("Please enter Span Length information first", boxes(0))
-        Assert.Equal(0, screen.tabBallPark.SelectedIndex)
-        Assert.Equal(0, CType(screen.dgSpan.DataSource, DataTable).Rows.Count)
+            Assert.Equal(1, boxes.Count)
+            Assert.StartsWith("Please enter Span Length information first", boxes(0))
+            Assert.Equal(0, screen.tabBallPark.SelectedIndex)
+            Assert.Equal(0, CType(screen.dgSpan.DataSource, DataTable).Rows.Count)
+            ' General as it shows: no data tab's footer messages, nothing to print.
+            Assert.Equal({False, False}, FooterMessages())
+            Assert.False(screen.PrintmenuItem.Enabled)
+        Next
     End Sub
 
     <Fact>

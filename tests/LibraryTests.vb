@@ -27,6 +27,7 @@ Public Class LibraryTests
         Assert.Equal(plain, IO.File.ReadAllText(file))
         Assert.False(enc.Encrypt(folder & "missing.xml"))
         Assert.Equal("14'-6""", enc.DecryptString(enc.EncryptString("14'-6""")))
+        Assert.Equal("Québec", enc.DecryptString(enc.EncryptString("Québec")))
     End Sub
 
     <Fact>
@@ -84,6 +85,7 @@ Public Class LibraryTests
         Assert.Equal("32""", db.GetData("ID='9'", file, "RefItem").Tables(0).Rows(0)("Value"))
         Dim shown As List(Of String) = AnswerBoxes(DialogResult.OK, Sub() db.ProcessReference(file, {"Spacing", "9", "48""", "48"}))
         Assert.Equal({"Duplicate Record"}, shown)
+        Assert.True(IO.File.ReadAllBytes(file)(0) >= 123) ' scrambled again after the refusal
     End Sub
 
     <Fact>
@@ -129,13 +131,23 @@ Public Class LibraryTests
         Assert.Equal("11 7/8"" TJI 210", products.Rows(0)("PRODUCT"))
         Dim panels As DataTable = db.GetFloorPanelExcelData(book)
         Assert.Equal(1, panels.Rows.Count) ' the row without a sheet price is left out
-        Assert.Equal(3, db.LoadProductExcelData(products, folder))
-        Assert.Equal(1, db.LoadProductExcelData(panels, folder))
+        ' The sheet numbers its rows 1, 2, 3: each price goes to the record of the same name,
+        ' which keeps its SKU number and inventory flag.
         Dim ds As New DataSet
         ds.ReadXml(folder & "ProductMaster.xml")
-        Assert.Equal("2.95", ds.Tables(1).Select("ID='2'")(0)("LFPrice"))
+        Dim row210 As DataRow = ds.Tables(1).Select("ID='2'")(0)
+        row210("SKUNumber") = "TJ210-118"
+        row210("Inventory") = "1"
+        ds.WriteXml(folder & "ProductMaster.xml")
+        Assert.Equal(3, db.LoadProductExcelData(products, folder))
+        Assert.Equal(1, db.LoadProductExcelData(panels, folder))
+        ds = New DataSet
+        ds.ReadXml(folder & "ProductMaster.xml")
+        row210 = ds.Tables(1).Select("ID='2'")(0)
+        Assert.Equal({"2.95", "TJ210-118", "1"}, {row210("LFPrice"), row210("SKUNumber"), row210("Inventory")})
         Assert.Equal("2.10", ds.Tables(1).Select("ID='1'")(0)("LFPrice"))
         Assert.Equal("0.90", db.GetData("ID='5'", folder & "Sheathing.xml", "Sheathing").Tables(0).Rows(0)("SubfloorPrice"))
+        Assert.Equal("0.95", db.GetData("ID='1'", folder & "Sheathing.xml", "Sheathing").Tables(0).Rows(0)("SubfloorPrice"))
     End Sub
 
     <Fact>

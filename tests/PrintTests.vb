@@ -109,6 +109,11 @@ Public Class PrintTests
         Assert.Equal("9 1/2""", ds.Tables("FloorSystem").Rows(0)("ProductDepth"))
         ' The entry with only a spacing holds no data and is left out.
         Assert.Equal(1, ds.Tables("ComparisonPerformance").Rows.Count)
+        ' Without the contact file the client stays blank, once its read error is shown.
+        File.Delete(mstrPath & "ContactInfo.xml")
+        Dim blank As EstimatorData = Nothing
+        Assert.Equal(1, AnswerBoxes(DialogResult.OK, Sub() blank = New EstimatorData).Count)
+        Assert.Equal("", blank.Client.Name)
     End Sub
 
     <Fact>

@@ -30,10 +30,11 @@ Public Class clsEncryption
     ''' To read from encrypted XML
     ''' </summary>
     Public Sub DecryptXML(ByVal strXMLFile As String, ByVal dsXML As DataSet)
+        Dim objFileStream As FileStream = Nothing
         Try
             Dim key As Byte()
             Dim objCryptoStream As CryptoStream
-            Dim objFileStream As New FileStream(strXMLFile, FileMode.Open)
+            objFileStream = New FileStream(strXMLFile, FileMode.Open)
             Dim objRijndaelManagedObj As RijndaelManaged
             Dim objStreamReader As New StreamReader(objFileStream)
             Dim UE As New UnicodeEncoding()
@@ -42,10 +43,12 @@ Public Class clsEncryption
             objCryptoStream = New CryptoStream(objFileStream, objRijndaelManagedObj.CreateDecryptor(key, key), CryptoStreamMode.Read)
             dsXML.ReadXml(objCryptoStream)
             objStreamReader.Close()
-            objFileStream.Close()
 
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
+        Finally
+            ' Closed on the error path too, so a file that fails to read is not left locked.
+            If objFileStream IsNot Nothing Then objFileStream.Close()
         End Try
     End Sub
 End Class

@@ -634,8 +634,11 @@ Public Class clsBallParkEstimator
             DataSet_ProductMaster.ReadXml(strDirPath1 & "ProductMaster.xml")
             encryptionTmp.Decrypt(strDirPath1 & "ConversionList.xml")
             encryptionTmp.Decrypt(strDirPath1 & "ConversionList.xsd")
+            encryptionTmp.Encrypt(strDirPath1 & "ProductMaster.xsd")
+            encryptionTmp.Encrypt(strDirPath1 & "ConversionList.xml")
+            encryptionTmp.Encrypt(strDirPath1 & "ConversionList.xsd")
         End If
-        rowList = DataSet_ProductMaster.Tables(1).Select("ProductName = '" & sProduct & "'")
+        rowList = DataSet_ProductMaster.Tables(1).Select("ProductName = '" & Replace(sProduct, "'", "''") & "'")
         If rowList.Length > 0 Then
             strTmp = CStr(rowList(0)("ID"))
         End If
@@ -1003,8 +1006,7 @@ Public Class clsBallParkEstimator
             strTitle = strTitle.Replace("Encrypt", "Decrypt")
         End If
 
-        ' Returns False only when the user answers No. Errors during encryption or decryption are
-        ' swallowed, and True is still returned.
+        ' Returns False when the user answers No or the folder's files can't be listed.
         If MsgBox(strMsg, MsgBoxStyle.YesNo, strTitle) = MsgBoxResult.No Then Return False
 
         Try
@@ -1030,6 +1032,7 @@ Public Class clsBallParkEstimator
             End If
 
         Catch ex As Exception
+            Return False
         End Try
         Return True
     End Function

@@ -296,6 +296,8 @@ Public Class clsDatabase
 
             If rows.Length > 0 Then
                 MsgBox("Duplicate Record")
+                objEncryption.Encrypt(vstrFilename)
+                objEncryption.Encrypt(vstrFilename.Replace(".xml", ".xsd"))
                 Exit Function
             Else
                 Dim dt As DataTable = New DataTable()
@@ -385,6 +387,12 @@ Public Class clsDatabase
                                               blnRecordUpdate, False)
             Else
                 strCriteria = "ID='" & arrField(0) & "'"
+                ' An edit keeps the record's own inventory flag and SKU number.
+                Dim dsProduct As New DataSet
+                dsProduct.ReadXml(mstrPath & "ProductMaster.xml")
+                Dim rowProduct As DataRow = dsProduct.Tables(1).Select(strCriteria)(0)
+                arrField(4) = rowProduct("Inventory").ToString
+                arrField(6) = rowProduct("SKUNumber").ToString
                 RecordExists = Me.ProcessData(arrField, _
                                               False, _
                                               mstrPath & "ProductMaster.xml", _
@@ -837,15 +845,15 @@ Public Class clsDatabase
                 ' Only products already present under the exact same name are updated. The
                 ' untrimmed spreadsheet text is matched, and no product is ever added from the
                 ' sheet.
-                Rows = dsProductMaster.Tables(1).Select("ProductName = '" & strProductPrice & "'")
+                Rows = dsProductMaster.Tables(1).Select("ProductName = '" & Replace(strProductPrice, "'", "''") & "'")
 
                 If Rows.Length = 0 Then
                     Return False
                 End If
                 blnUpdate = False
                 ' blnUpdate False selects edit mode, so the price is written onto the existing
-                ' record.
-                blnResult = Me.SaveProductMaster_FromExcelFile(strID, strProductPrice, strSeries, strDepth, strPrice, mstrPath, blnUpdate)
+                ' record, found by the ID of the product matched above.
+                blnResult = Me.SaveProductMaster_FromExcelFile(Rows(0)("ID"), strProductPrice, strSeries, strDepth, strPrice, mstrPath, blnUpdate)
 
             ElseIf strProductPrice.Length > 0 Then
                 'PROCESS ROW AS FLOORPANEL
@@ -874,9 +882,9 @@ Public Class clsDatabase
                 End If
 
                 blnUpdate = False
-                ' The Sheathing record is matched by ID against the spreadsheet's ROW_ID, while
-                ' the reference IDs found above overwrite its SubFloorID and ThicknessID.
-                blnResult = Me.SaveSheathing_FromExcelFile(strPrice, sSubFloorID, strDepth, strSubfloorPrice, mstrPath, blnUpdate)
+                ' The Sheathing record matched above is written by its own ID, whatever the
+                ' spreadsheet's ROW_ID.
+                blnResult = Me.SaveSheathing_FromExcelFile(strPrice, Rows(0)("ID"), strDepth, strSubfloorPrice, mstrPath, blnUpdate)
 
             End If
             Return blnResult
@@ -894,7 +902,7 @@ Public Class clsDatabase
 
 
         If ds1.Tables.Count > 0 Then
-            strCriteria = "Reference = '" & strReferenceType & "' AND Value = '" & strValue & "'"
+            strCriteria = "Reference = '" & strReferenceType & "' AND Value = '" & Replace(strValue, "'", "''") & "'"
             sRow = ds1.Tables(1).Select(strCriteria)
 
             If sRow.Length > 0 Then

@@ -12,11 +12,12 @@ namespace Encryption {
             FileStream SourceStream;
             try
             {
-                SourceStream = File.OpenRead(vstrFileName);
-                int iSize = (int)SourceStream.Length;
-                byData = new byte[iSize];
-                SourceStream.Read(byData, 0, iSize);
-                SourceStream.Close();
+                using (SourceStream = File.OpenRead(vstrFileName))
+                {
+                    int iSize = (int)SourceStream.Length;
+                    byData = new byte[iSize];
+                    SourceStream.Read(byData, 0, iSize);
+                }
             }
             catch
             {
@@ -35,9 +36,8 @@ namespace Encryption {
             }
             try
             {
-                SourceStream = File.OpenWrite(vstrFileName);
-                SourceStream.Write(byData,0,byData.Length-1);
-                SourceStream.Close();
+                using (SourceStream = File.OpenWrite(vstrFileName))
+                    SourceStream.Write(byData,0,byData.Length-1);
             }
             catch
             {
@@ -51,11 +51,12 @@ namespace Encryption {
             byte[] byData;
             try
             {
-                SourceStream = File.OpenRead(vstrFileName);
-                int iSize = (int)SourceStream.Length;
-                byData = new byte[iSize];
-                SourceStream.Read(byData, 0, iSize);
-                SourceStream.Close();
+                using (SourceStream = File.OpenRead(vstrFileName))
+                {
+                    int iSize = (int)SourceStream.Length;
+                    byData = new byte[iSize];
+                    SourceStream.Read(byData, 0, iSize);
+                }
             }
             catch
             {
@@ -74,9 +75,8 @@ namespace Encryption {
             }
             try
             {
-                SourceStream = File.OpenWrite(vstrFileName);
-                SourceStream.Write(byData, 0, byData.Length - 1);
-                SourceStream.Close();
+                using (SourceStream = File.OpenWrite(vstrFileName))
+                    SourceStream.Write(byData, 0, byData.Length - 1);
             }
             catch
             {
@@ -89,7 +89,7 @@ namespace Encryption {
             byte[] byData;
             try
             {
-                byData = Encoding.ASCII.GetBytes(vstrParameter);
+                byData = Encoding.UTF8.GetBytes(vstrParameter);
             }
             catch
             {
@@ -111,6 +111,7 @@ namespace Encryption {
             try
             {
                 int i=0;
+                bytDataBytes = (byte[])bytDataBytes.Clone();
                 for(;i<bytDataBytes.Length;i++)
                     bytDataBytes[i] = (byte)(bytDataBytes[i] ^ 2654435769);
             }
@@ -118,7 +119,7 @@ namespace Encryption {
             {
                 return null;
             }
-            string strData = Encoding.ASCII.GetString(bytDataBytes, 0, bytDataBytes.Length);
+            string strData = Encoding.UTF8.GetString(bytDataBytes, 0, bytDataBytes.Length);
             return strData;
         }
 	}

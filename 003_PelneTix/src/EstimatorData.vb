@@ -750,8 +750,8 @@ Public Class Customer
             Me._city = dsInputData.Tables(0).Rows(0)("City")
             Me._zip = dsInputData.Tables(0).Rows(0)("ZipCode")
             Me._email = dsInputData.Tables(0).Rows(0)("Email")
+            dsInputData.Dispose()
         End If
-        dsInputData.Dispose()
         dsInputData = Nothing
         objxml = Nothing
     End Sub

@@ -237,11 +237,12 @@ Public Class EstimatorReport2
     Private Sub Detail_Format(ByVal sender As Object, ByVal e As EventArgs) Handles Detail.Format
 
         ' These texts replace the layout's text each time Detail formats. Label1 is appended to
-        ' rather than replaced, so its layout text stays in front.
+        ' rather than replaced, so its layout text stays in front, and only once.
         Label6.Text = "Province:"
         Label7.Text = "Postal Code:"
         lblFooterBlankMSG.Text = "Blank - Span failed NBCC 2005 vibration criteria or failed both L/480 and L/360 Live load deflection criteria"
-        Label1.Text += "   *Spans do not meet NBCC 2005 vibration criteria as ratified by CCMC.*"
+        Const strVibrationNote As String = "   *Spans do not meet NBCC 2005 vibration criteria as ratified by CCMC.*"
+        If Not Label1.Text.EndsWith(strVibrationNote) Then Label1.Text += strVibrationNote
 
         ' DataSource must be a DataSet holding the FloorSystem, EstimatorGridItem and
         ' ComparisonPerformance tables. The parameterless constructor does not assign DataSource,

@@ -147,8 +147,8 @@ Module ModCommon
         str1 = str1.Replace("/", "\")
         n = str1.LastIndexOfAny("\")
         If n > 0 Then RemovePathExt = str1.Substring(n + 1)
-        ' Cuts at the first dot: "c:/d/a.b.xml" gives "a".
-        nMax = RemovePathExt.IndexOf(".")
+        ' Cuts at the last dot: "c:/d/a.b.xml" gives "a.b".
+        nMax = RemovePathExt.LastIndexOf(".")
         If nMax > 0 Then RemovePathExt = RemovePathExt.Substring(0, nMax)
     End Function
 

@@ -105,11 +105,11 @@ Partial Public Class frmBallPark
             If cboSpan.Items.Count > 0 Then
                 cboSpan.SelectedIndex = 0
             End If
-            If cboType.Items.Count > 1 Then
+            If cboType.Items.Count > 0 Then
 
                 cboType.SelectedIndex = 0
-                ' Defaults are set only when the type list has more than one item. The thickness
-                ' default is the first item containing "23/32".
+                ' Defaults are set whenever the type list has an item. The thickness default is
+                ' the first item containing "23/32".
                 cboThickness.SelectedIndex = selectedSheathingThickness(cboThickness, "23/32")
             End If
 
@@ -188,13 +188,13 @@ ByVal thickness As String) As Integer
 
             If cboType.Text = "" Then
                 MsgBox("Please enter Floor Panel Type information first  ", MsgBoxStyle.Information, "Additional Info required")
-                cboSpan.Focus()
+                cboType.Focus()
                 Exit Function
             End If
 
             If cboThickness.Text = "" Then
                 MsgBox("Please enter Floor Panel Thickness information first  ", MsgBoxStyle.Information, "Additional Info required")
-                cboSpan.Focus()
+                cboThickness.Focus()
                 Exit Function
             End If
 
@@ -433,7 +433,8 @@ ByVal thickness As String) As Integer
                 SetTextBoxesVisible(False)
 
                 ShowGridDescription()
-                ExecuteSelectedIndexChange(1)
+                ' Missing inputs leave this tab covered, with printing off.
+                If Not ExecuteSelectedIndexChange(1) Then Exit Sub
                 Label_ClearScreen1.Visible = False
                 PrintmenuItem.Enabled = True
                 ShowMessage1(MsgScrID.MsgComparision)
@@ -443,13 +444,15 @@ ByVal thickness As String) As Integer
                 End If
 
                 ShowGridDescription()
-                ' A stale estimator is rebuilt first. A False result skips this tab's own fill,
-                ' but the rest of the case still runs.
+                ' A stale estimator is rebuilt first. A False result skips the rest of this case,
+                ' so the tab stays covered.
                 If blnEstimatorFlag = False Then
                     blnExecuteP2 = ExecuteSelectedIndexChange(1)
                 End If
                 If blnExecuteP2 = True Then
                     ExecuteSelectedIndexChange(2)
+                Else
+                    Exit Sub
                 End If
 
                 'Show the textbox that displays the "39PA/75TL" on the
@@ -470,6 +473,8 @@ ByVal thickness As String) As Integer
                 End If
                 If blnExecuteP2 = True Then
                     ExecuteSelectedIndexChange(3)
+                Else
+                    Exit Sub
                 End If
 
                 'Show the textbox that displays the "39PA/75TL" on the
@@ -529,7 +534,7 @@ ByVal thickness As String) As Integer
 
                         If cboType.Text = "" Then
                             MsgBox("Please enter Floor Panel Type information first  ", MsgBoxStyle.Information, "Additional Info required")
-                            cboSpan.Focus()
+                            cboType.Focus()
                             Return False
                         End If
 
@@ -598,7 +603,8 @@ ByVal thickness As String) As Integer
                             dtProPerformance78 = aFillGridEstimator("SUBSTITUTION2")
                             dtProPerformanceST34 = CreateSubstitutionDataset(dtProPerformance34, "3/4")
                             dtProPerformanceST78 = CreateSubstitutionDataset(dtProPerformance78, "7/8")
-                            boolProPerformanceTables = True
+                            ' A failed fetch (Nothing) is tried again the next time a tab opens.
+                            boolProPerformanceTables = Not (dtProPerformance34 Is Nothing Or dtProPerformance78 Is Nothing)
 
                             Me.Cursor = Cursors.Default
                         End If
@@ -658,7 +664,8 @@ ByVal thickness As String) As Integer
                             dtProPerformance78 = aFillGridEstimator("SUBSTITUTION2")
                             dtProPerformanceST34 = CreateSubstitutionDataset(dtProPerformance34, "3/4")
                             dtProPerformanceST78 = CreateSubstitutionDataset(dtProPerformance78, "7/8")
-                            boolProPerformanceTables = True
+                            ' A failed fetch (Nothing) is tried again the next time a tab opens.
+                            boolProPerformanceTables = Not (dtProPerformance34 Is Nothing Or dtProPerformance78 Is Nothing)
 
                             Me.Cursor = Cursors.Default
                         End If

@@ -160,7 +160,7 @@ Partial Public Class frmBallPark
 
                 'Set Comments for Rating
                 Dim str As String = "Deck Attachment: "
-                str += Me.optDeck1.Text
+                str += IIf(Me.optDeck1.Checked, Me.optDeck1.Text, Me.optDeck2.Text)
                 If RadioButton_Ceiling.Checked Then
                     str += " - " & RadioButton_Ceiling.Text
                 ElseIf RadioButton_Strapping.Checked Then
@@ -201,6 +201,7 @@ Partial Public Class frmBallPark
             End Try
 
         End If
+        CustomerDisplay.Dispose()
 
     End Sub
 

@@ -73,7 +73,12 @@ Partial Public Class frmBallPark
     End Sub
 
     Protected Overloads Overrides Sub Dispose(ByVal disposing As Boolean)
-
+        If disposing Then
+            If Not (components Is Nothing) Then
+                components.Dispose()
+            End If
+        End If
+        MyBase.Dispose(disposing)
     End Sub
 
     'Required by the Windows Form Designer
