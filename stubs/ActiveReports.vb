@@ -1,5 +1,5 @@
 ' Plain stand-in for the DataDynamics.ActiveReports report engine (a commercial library that
-' can't be had here), written from the calls that 003_PelneTix makes and holding only those
+' can't be had here), written from the calls that PelneTix makes and holding only those
 ' members. It is no renderer: a report is laid out as plain text. LoadLayout reads the
 ' report's embedded layout (an XML file of this stand-in's own making: one element per
 ' section, holding its controls in order, with X/Y/W/H in inches). Run formats each section for

@@ -13,7 +13,7 @@ Public Module TestSupport
     Public ReadOnly DataFolder As String = Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "data") & "/"
 
 
-    ''' <summary>A fresh temp folder holding a copy of 003_PelneTix/data; the path ends in "/".</summary>
+    ''' <summary>A fresh temp folder holding a copy of PelneTix/data; the path ends in "/".</summary>
     Public Function ShippedDataCopy() As String
         Dim folder As String = Path.Combine(Path.GetTempPath(), "pelnetix-" & Guid.NewGuid.ToString("N")) & "/"
         Directory.CreateDirectory(folder)
