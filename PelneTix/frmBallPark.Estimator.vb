@@ -120,7 +120,7 @@ Partial Public Class frmBallPark
 
             objBallPark = Nothing
         Catch ex As Exception
-            MsgBox(initConstant.strAppErrorMsg.ToString & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle.ToString)
+            MsgBox(initConstant.strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle)
             objBallPark = Nothing
         Finally
             ' Each file decrypted in the Try block is encrypted again here, whether or not the
@@ -140,15 +140,15 @@ ByVal thickness As String) As Integer
 
         ' Create an object variable of type ComboBox.Set the object 
         ' variable equal to the ComboBox control.
-        Dim cboThickness As ComboBox
+        Dim cmbBox As ComboBox
         ' Throws if objCtr is not a ComboBox. Items are read as strings and matched by substring,
         ' so the first item containing the text wins.
-        cboThickness = CType(objCtr, ComboBox)
+        cmbBox = CType(objCtr, ComboBox)
 
         Dim index As Integer
-        For index = 0 To cboThickness.Items.Count - 1
+        For index = 0 To cmbBox.Items.Count - 1
 
-            If CStr(cboThickness.Items(index)).Contains(thickness) Then
+            If CStr(cmbBox.Items(index)).Contains(thickness) Then
                 Exit For
             End If
         Next
@@ -235,15 +235,15 @@ ByVal thickness As String) As Integer
             End If
 
             If RadioButton_Ceiling.Checked Then
-                strCeiling = CStr(2)
+                strCeiling = "2"
             Else
-                strCeiling = CStr(0)
+                strCeiling = "0"
             End If
 
             If RadioButton_Strapping.Checked Then
-                strStrap = CStr(2)
+                strStrap = "2"
             Else
-                strStrap = CStr(0)
+                strStrap = "0"
             End If
 
 
@@ -403,7 +403,7 @@ ByVal thickness As String) As Integer
             objBallPark = Nothing
 
         Catch ex As Exception
-            MsgBox(initConstant.strAppErrorMsg.ToString & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle.ToString)
+            MsgBox(initConstant.strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle)
             objBallPark = Nothing
         End Try
     End Function
@@ -426,7 +426,7 @@ ByVal thickness As String) As Integer
                 SetTextBoxesVisible(False)
 
                 PrintmenuItem.Enabled = False
-                ShowMessage1(MsgScrID.MsgEstimator)
+                ShowMessage(MsgScrID.MsgEstimator)
             Case 1
                 'Hide the textbox that displays the "39PA/75TL" on the
                 'Pro Performance screens.
@@ -437,7 +437,7 @@ ByVal thickness As String) As Integer
                 If Not ExecuteSelectedIndexChange(1) Then Exit Sub
                 Label_ClearScreen1.Visible = False
                 PrintmenuItem.Enabled = True
-                ShowMessage1(MsgScrID.MsgComparision)
+                ShowMessage(MsgScrID.MsgComparision)
             Case 2
                 If CheckPerformanceSelection() Then
                     Exit Sub
@@ -461,7 +461,7 @@ ByVal thickness As String) As Integer
 
                 Label_ClearScreen2.Visible = False
                 PrintmenuItem.Enabled = True
-                ShowMessage1(MsgScrID.MsgPerformancePlus)
+                ShowMessage(MsgScrID.MsgPerformancePlus)
             Case 3
                 If CheckPerformanceSelection() Then
                     Exit Sub
@@ -483,7 +483,7 @@ ByVal thickness As String) As Integer
 
                 Label_ClearScreen3.Visible = False
                 PrintmenuItem.Enabled = True
-                ShowMessage1(MsgScrID.MsgPerformancePlus)
+                ShowMessage(MsgScrID.MsgPerformancePlus)
         End Select
     End Sub
 
@@ -492,15 +492,10 @@ ByVal thickness As String) As Integer
         If cboType.Text.IndexOf("Performance") >= 0 Then
 
 
-            Dim strMsg As String
-            Dim strTitle As String
-            strMsg = "This selection is not required for VELMENEX-Performance Plus Panel® "
-            strTitle = "VELMENEX-Performance Plus Panel® - Selection is not Valid"
-
             ClearDataGrids("SUBSTITUTION")
             ClearDataGrids("COMPARISON")
 
-            MsgBox(strMsg, MsgBoxStyle.Information, strTitle)
+            MsgBox("This selection is not required for VELMENEX-Performance Plus Panel® ", MsgBoxStyle.Information, "VELMENEX-Performance Plus Panel® - Selection is not Valid")
             ' Setting SelectedIndex raises tabBallPark_SelectedIndexChanged again, so Case 0 runs
             ' inside this call before True is returned. Callers must exit at once so the rest of
             ' their case does not run while tab 0 is showing.
@@ -514,10 +509,10 @@ ByVal thickness As String) As Integer
     End Function
 
 
-    Private Function ExecuteSelectedIndexChange(ByVal index1 As Integer) As Boolean
+    Private Function ExecuteSelectedIndexChange(ByVal index As Integer) As Boolean
         Try
 
-            Select Case index1
+            Select Case index
                 Case 1
                     'An addition condition added to fetch the base Datatable
                     If blnEstimatorFlag = False Then
@@ -706,18 +701,18 @@ ByVal thickness As String) As Integer
 
             End Select
         Catch ex As Exception
-            MsgBox(initConstant.strAppErrorMsg.ToString & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle.ToString)
+            MsgBox(initConstant.strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle)
             Return False
         End Try
         Return True
     End Function
 
 
-    Public Sub ClearDataGrids(ByVal sType1 As String)
-        If sType1 = "ESTIMATOR" Or sType1 = "ALL" Then
+    Public Sub ClearDataGrids(ByVal sType As String)
+        If sType = "ESTIMATOR" Or sType = "ALL" Then
             dgSpan.DataSource = EmptyGridTable()
         End If
-        If sType1 = "COMPARISON" Or sType1 = "ALL" Then
+        If sType = "COMPARISON" Or sType = "ALL" Then
             dgFSComparison.DataSource = EmptyGridTable()
             txtTjProRating.Text = ""
             txtSqftPrice.Text = ""
@@ -726,7 +721,7 @@ ByVal thickness As String) As Integer
             cboDepth.SelectedIndex = -1
             cboSpacing.SelectedIndex = -1
         End If
-        If sType1 = "SUBSTITUTION" Or sType1 = "ALL" Then
+        If sType = "SUBSTITUTION" Or sType = "ALL" Then
             dgPPlus1.DataSource = EmptyGridTable()
             dgPPlus2.DataSource = EmptyGridTable()
             txtTjPro.Text = ""
@@ -738,10 +733,10 @@ ByVal thickness As String) As Integer
         End If
     End Sub
 
-    Private Sub ClearProPerformanceTables(ByVal boolClear2 As Boolean)
+    Private Sub ClearProPerformanceTables(ByVal boolClearSubstitution As Boolean)
 
         ' The fetched tables are emptied whenever they exist; the substitution tables only when
-        ' boolClear2 is True.
+        ' boolClearSubstitution is True.
         If dtProPerformance34 Is Nothing Then
         Else
             dtProPerformance34.Rows.Clear()
@@ -753,12 +748,12 @@ ByVal thickness As String) As Integer
         End If
 
         If dtProPerformanceST34 Is Nothing Then
-        ElseIf boolClear2 Then
+        ElseIf boolClearSubstitution Then
             dtProPerformanceST34.Rows.Clear()
         End If
 
         If dtProPerformanceST78 Is Nothing Then
-        ElseIf boolClear2 Then
+        ElseIf boolClearSubstitution Then
             dtProPerformanceST78.Rows.Clear()
         End If
 
@@ -790,7 +785,7 @@ ByVal thickness As String) As Integer
             SetSpanPicture()
 
         Catch ex As Exception
-            MsgBox(initConstant.strAppErrorMsg.ToString & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle.ToString)
+            MsgBox(initConstant.strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle)
         End Try
     End Sub
 

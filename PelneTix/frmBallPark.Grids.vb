@@ -212,7 +212,7 @@ Partial Public Class frmBallPark
         Label_Span4a.Visible = Not optSimple.Checked
     End Sub
 
-    Private Sub ShowMessage1(ByVal screenID As MsgScrID)
+    Private Sub ShowMessage(ByVal screenID As MsgScrID)
         Select Case screenID
             Case MsgScrID.MsgEstimator
                 displayLoad = False

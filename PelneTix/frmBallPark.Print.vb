@@ -4,23 +4,19 @@ Imports ComparisEstimator
 Partial Public Class frmBallPark
     Inherits System.Windows.Forms.Form
 
-#Region " Windows Form Designer generated code "
-#End Region
-
     ''' <summary>
     ''' Builds a fresh EstimatorData from the grids and option controls and opens the report.
     ''' Nothing happens unless the customer dialog returns OK.
     ''' </summary>
-    Private Sub MenuItem2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintmenuItem.Click
+    Private Sub PrintmenuItem_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles PrintmenuItem.Click
         Dim CustomerDisplay As New frmCustomerDisplay
-        Dim Result As DialogResult = CustomerDisplay.ShowDialog
 
-        If Result = DialogResult.OK Then
+        If CustomerDisplay.ShowDialog = DialogResult.OK Then
 
             ' A new object per print keeps values from an earlier report from carrying over.
             EstimatorDataObject = New EstimatorData
 
-            Dim FSSubstitutionDataTable As DataTable = Me.dgSpan.DataSource
+            Dim FSEstimatorDataTable As DataTable = Me.dgSpan.DataSource
             Dim FSComparisonDataTable As DataTable = Me.dgFSComparison.DataSource
             Dim FSSubstituationPlus1DataTable As DataTable = Me.dgPPlus1.DataSource
             Dim FSSubstituationPlus2DataTable As DataTable = Me.dgPPlus2.DataSource
@@ -34,15 +30,15 @@ Partial Public Class frmBallPark
                 Dim i As Integer = 0
 
                 'Add Estimator Grid Data
-                If Not FSSubstitutionDataTable Is Nothing AndAlso FSSubstitutionDataTable.Rows.Count > 0 Then
+                If Not FSEstimatorDataTable Is Nothing AndAlso FSEstimatorDataTable.Rows.Count > 0 Then
 
                     ' VB declares the upper bound, not the length. Three rows give grid(2), which
                     ' holds indices 0 to 2.
-                    Dim grid(FSSubstitutionDataTable.Rows.Count - 1) As EstimatorGridItem
+                    Dim grid(FSEstimatorDataTable.Rows.Count - 1) As EstimatorGridItem
                     Dim gridRow As EstimatorGridItem
-                    For i = 0 To FSSubstitutionDataTable.Rows.Count - 1
+                    For i = 0 To FSEstimatorDataTable.Rows.Count - 1
                         gridRow = New EstimatorGridItem
-                        row = FSSubstitutionDataTable.Rows(i)
+                        row = FSEstimatorDataTable.Rows(i)
                         ' Columns are looked up by name. A renamed or missing column throws, and
                         ' the Catch below shows the message without producing a report.
                         gridRow.Product = row("Product")
@@ -211,8 +207,7 @@ Partial Public Class frmBallPark
 
     Private Sub MenuItem3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MenuItem3.Click
         ' A new PageSettings each time means choices made in an earlier page setup are not kept.
-        Dim pageSetting As New Printing.PageSettings()
-        Me.PageSetup.PageSettings = pageSetting
+        Me.PageSetup.PageSettings = New Printing.PageSettings()
         PageSetup.ShowDialog()
 
     End Sub
