@@ -27,7 +27,7 @@ Public Class clsBallParkEstimator
     ''' <summary>
     ''' Paths are built by plain concatenation, so this folder must end with a separator.
     ''' </summary>
-    Private strDirPath1 As String
+    Private strDirPath As String
 
     Public Function CalculatePrice(ByVal vdblTJProRating As Double, ByVal vdblLFPrice As Double, ByVal vDblConversionFactor As Double, ByVal vintSheathing As Integer, ByVal vintThickness As Integer, ByVal vintWasteFactor As Integer, ByVal vdblSubFloorPrice As Double) As Double
 
@@ -68,8 +68,8 @@ Public Class clsBallParkEstimator
         Dim encryptionTmp As New Encryption.clsEncryption
         Dim strConvLookupValues(13) As String
         Dim dblSubFloorEstimator As Double
-        Dim intTmpPrice As Integer
-        Dim dblCalcs As Double
+        Dim intProRating As Integer
+        Dim dblCost As Double
 
 
         Try
@@ -96,7 +96,7 @@ Public Class clsBallParkEstimator
             Dim strSpanLength As String = vParamArray(1)
             Dim strPath As String = vstrPath
             ' get the WasteFactor value
-            strDirPath1 = strPath
+            strDirPath = strPath
             ' Sets the intWasteFactor field and dblSubFloorEstimator. When subfloor pricing is
             ' off, the estimator stays 0 and the subfloor term adds nothing whatever the waste.
             GetSheathing(strPath, vParamArray(4), vParamArray(3), intWasteFactor, dblSubFloorEstimator)
@@ -143,19 +143,19 @@ Public Class clsBallParkEstimator
                         ' blnStrapping is passed ByRef and shared by every call in this loop. Once
                         ' a debugging user cancels the error prompt, later failures in the same
                         ' run stay silent.
-                        intTmpPrice = CalculateProRating(strConvLookupValues, strPath, strSpanLength, blnStrapping)
+                        intProRating = CalculateProRating(strConvLookupValues, strPath, strSpanLength, blnStrapping)
 
 
-                        dblCalcs = CalculatePrice(intTmpPrice, CDbl(ds_ProductMaster.Tables(1).Rows(intProduct)("LFPrice")), _
+                        dblCost = CalculatePrice(intProRating, CDbl(ds_ProductMaster.Tables(1).Rows(intProduct)("LFPrice")), _
                           CDbl(ds_ConversionList.Tables(1).Rows(intConvRow)("ConversionFactor")), CInt(vParamArray(4)), _
                           CInt(vParamArray(3)), intWasteFactor, dblSubFloorEstimator)
 
                         ' make sure the value is more than 0 or empty 
-                        If intTmpPrice <> 0 Then
+                        If intProRating <> 0 Then
                             ' A zero rating blanks both cells of the pair rather than showing a
                             ' zero cost.
-                            rowEstimator(intCount) = intTmpPrice
-                            rowEstimator(intCount + 1) = FormatNumber(dblCalcs, 2)
+                            rowEstimator(intCount) = intProRating
+                            rowEstimator(intCount + 1) = FormatNumber(dblCost, 2)
                         Else
                             rowEstimator(intCount) = ""
                             rowEstimator(intCount + 1) = ""
@@ -165,8 +165,8 @@ Public Class clsBallParkEstimator
                         ' write into Series and Depth.
                         intCount = intCount + 2
                     Next
-                    ' 2.0.1187.03 - removed check for intTmpPrice so that empty data rows were not added to the table
-                    If dblCalcs <> 0 Then
+                    ' 2.0.1187.03 - removed check for intProRating so that empty data rows were not added to the table
+                    If dblCost <> 0 Then
                         dtEstimator.Rows.Add(rowEstimator)
                     End If
                 Next
@@ -421,7 +421,7 @@ Public Class clsBallParkEstimator
         'Products declared to retrieve row from product master
         Dim strProductMaster As String
         Dim strSpanType As String
-        Dim strLoading As String
+        Dim strCeiling As String
         Dim strSpacing As String
         Dim strSheathing As String
         Dim strThickness As String
@@ -439,7 +439,7 @@ Public Class clsBallParkEstimator
 
         sProduct = vParamArray(0)
         strSpanType = vParamArray(1)
-        strLoading = vParamArray(2)
+        strCeiling = vParamArray(2)
         strSheathing = vParamArray(3)
         strThickness = vParamArray(4)
         strProductMaster = vParamArray(5)
@@ -492,10 +492,10 @@ Public Class clsBallParkEstimator
             refMember = 1
             refStructuralSystem = 1
             refProductGroup = 1
-            ' These enums are set from Integers, so strStrapping and strLoading must be numeric
+            ' These enums are set from Integers, so strStrapping and strCeiling must be numeric
             ' strings.
             refStrapping = CInt(strStrapping)
-            refCeiling = CInt(strLoading)
+            refCeiling = CInt(strCeiling)
 
             ' Only product "1" counts as a non-joist product.
             If (sProduct = "1") Then
@@ -622,7 +622,7 @@ Public Class clsBallParkEstimator
 
     ''' <summary>
     ''' Returns the ID for a product name, or "" if none matches. When the product master is not yet
-    ''' loaded, it reads from strDirPath1.
+    ''' loaded, it reads from strDirPath.
     ''' </summary>
     Public Function GetProductID(ByVal sProduct As String)
         Dim rowList() As DataRow
@@ -630,13 +630,13 @@ Public Class clsBallParkEstimator
         strTmp = ""
         If DataSet_ProductMaster.Tables.Count = 0 Then
             Dim encryptionTmp As New Encryption.clsEncryption
-            encryptionTmp.Decrypt(strDirPath1 & "ProductMaster.xsd")
-            DataSet_ProductMaster.ReadXml(strDirPath1 & "ProductMaster.xml")
-            encryptionTmp.Decrypt(strDirPath1 & "ConversionList.xml")
-            encryptionTmp.Decrypt(strDirPath1 & "ConversionList.xsd")
-            encryptionTmp.Encrypt(strDirPath1 & "ProductMaster.xsd")
-            encryptionTmp.Encrypt(strDirPath1 & "ConversionList.xml")
-            encryptionTmp.Encrypt(strDirPath1 & "ConversionList.xsd")
+            encryptionTmp.Decrypt(strDirPath & "ProductMaster.xsd")
+            DataSet_ProductMaster.ReadXml(strDirPath & "ProductMaster.xml")
+            encryptionTmp.Decrypt(strDirPath & "ConversionList.xml")
+            encryptionTmp.Decrypt(strDirPath & "ConversionList.xsd")
+            encryptionTmp.Encrypt(strDirPath & "ProductMaster.xsd")
+            encryptionTmp.Encrypt(strDirPath & "ConversionList.xml")
+            encryptionTmp.Encrypt(strDirPath & "ConversionList.xsd")
         End If
         rowList = DataSet_ProductMaster.Tables(1).Select("ProductName = '" & Replace(sProduct, "'", "''") & "'")
         If rowList.Length > 0 Then
@@ -646,21 +646,21 @@ Public Class clsBallParkEstimator
     End Function
 
     '-- converts .ft-in" into double value
-    Private Function ConvertFootInchValue(ByVal str1 As String) As Double
+    Private Function ConvertFootInchValue(ByVal strValue As String) As Double
         Dim firstNum As Single
-        Dim strFirstNum As String = str1
+        Dim strFirstNum As String = strValue
 
         ' Splits on "-" into feet and inches, so "12-6" gives 12 + 6/12 = 12.5 feet, held as a
         ' Single.
-        If str1.IndexOf("-") >= 0 Then
+        If strValue.IndexOf("-") >= 0 Then
             Dim tmpStr As String
             Dim strarr() As String
-            strarr = Split(str1, "-")
+            strarr = Split(strValue, "-")
             strFirstNum = Trim(strarr(0))
             tmpStr = Trim(strarr(1)).Replace("""", "")
-            firstNum = ConvertFootInchValueX(strFirstNum) + ConvertFootInchValueX(tmpStr) / 12
+            firstNum = ConvertFootOrInchValue(strFirstNum) + ConvertFootOrInchValue(tmpStr) / 12
         Else
-            firstNum = ConvertFootInchValueX(strFirstNum)
+            firstNum = ConvertFootOrInchValue(strFirstNum)
         End If
         Return firstNum
     End Function
@@ -670,28 +670,28 @@ Public Class clsBallParkEstimator
     ''' first character; the number is then divided by 12. Convert.ToSingle uses the current culture
     ''' and throws on non-numeric text.
     ''' </summary>
-    Private Function ConvertFootInchValueX(ByVal sNum1 As String) As Double
-        Dim b As Single = 0
-        Dim tmpBoolean As Boolean
-        tmpBoolean = False
+    Private Function ConvertFootOrInchValue(ByVal sNum As String) As Double
+        Dim sngValue As Single = 0
+        Dim blnInches As Boolean
+        blnInches = False
 
-        If sNum1.IndexOf("""") > 0 Then
-            sNum1 = sNum1.Replace("""", "")
-            tmpBoolean = True
+        If sNum.IndexOf("""") > 0 Then
+            sNum = sNum.Replace("""", "")
+            blnInches = True
         End If
 
-        sNum1 = sNum1.Replace("'", "")
-        sNum1 = sNum1.Trim
+        sNum = sNum.Replace("'", "")
+        sNum = sNum.Trim
 
-        If sNum1.Length > 0 Then
-            b = Convert.ToSingle(sNum1)
+        If sNum.Length > 0 Then
+            sngValue = Convert.ToSingle(sNum)
         End If
 
-        If tmpBoolean Then
-            b = b / 12
+        If blnInches Then
+            sngValue = sngValue / 12
         End If
 
-        Return b
+        Return sngValue
     End Function
 
 
@@ -824,7 +824,7 @@ Public Class clsBallParkEstimator
             strProduct = dr.Item("Product").ToString
             ' Rows with an empty product name are left untouched.
             If strProduct <> "" Then
-                ' GetProductID may load ProductMaster from strDirPath1, so GetEstimatorInfo must
+                ' GetProductID may load ProductMaster from strDirPath, so GetEstimatorInfo must
                 ' already have run on this instance.
                 strProductId = GetProductID(strProduct)
                 ' update the filter to accomomate the SheathType and ShtThick to Filter Deflect Value
