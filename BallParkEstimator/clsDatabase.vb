@@ -679,19 +679,19 @@ Public Class clsDatabase
         End Try
     End Function
 
-    Public Function VerifyProductData(ByVal strDataFile1 As String) As Boolean
+    Public Function VerifyProductData(ByVal strDataFile As String) As Boolean
         ' Same sheet, range and column count as GetProductExcelData, so verification covers
         ' exactly the cells that get imported.
-        Return VerifyExcelData(strDataFile1, "A2..C100", 3, "Products")
+        Return VerifyExcelData(strDataFile, "A2..C100", 3, "Products")
     End Function
 
-    Public Function VerifyFloorPanelData(ByVal strDataFile1 As String) As Boolean
+    Public Function VerifyFloorPanelData(ByVal strDataFile As String) As Boolean
         ' Rows 5 to 103 of columns A to E, matching GetFloorPanelExcelData.
-        Return VerifyExcelData(strDataFile1, "A5..E103", 5, "FloorPanels")
+        Return VerifyExcelData(strDataFile, "A5..E103", 5, "FloorPanels")
     End Function
 
 
-    Public Function GetFloorPanelPricingTypeDesc(ByVal strDataFile1 As String) As String
+    Public Function GetFloorPanelPricingTypeDesc(ByVal strDataFile As String) As String
         Dim oXL As Excel.Application
         Dim oSheet As Excel.Worksheet = New Excel.WorksheetClass
         Dim oRng As Excel.Range
@@ -700,7 +700,7 @@ Public Class clsDatabase
 
         oXL = New Excel.Application
 
-        oSheet = oXL.Workbooks.Open(strDataFile1).Worksheets("FloorPanels")
+        oSheet = oXL.Workbooks.Open(strDataFile).Worksheets("FloorPanels")
         ' The pricing description is read from cell G1 of the FloorPanels sheet.
         oRng = oSheet.Range("G1")
         strPricingDesc = oRng.Value
@@ -714,10 +714,10 @@ Public Class clsDatabase
 
     End Function
 
-    Public Function GetProductExcelData(ByVal strDataFile1 As String) As DataTable
+    Public Function GetProductExcelData(ByVal strDataFile As String) As DataTable
         Dim dtECProducts As DataTable
         Try
-            dtECProducts = Me.GetExcelData(strDataFile1, "A2..C100", 3, "Products")
+            dtECProducts = Me.GetExcelData(strDataFile, "A2..C100", 3, "Products")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Return dtECProducts
@@ -725,11 +725,11 @@ Public Class clsDatabase
         Return dtECProducts
     End Function
 
-    Public Function GetFloorPanelExcelData(ByVal strDataFile1 As String) As DataTable
+    Public Function GetFloorPanelExcelData(ByVal strDataFile As String) As DataTable
         Dim dtFloorPanels As DataTable
 
         Try
-            dtFloorPanels = Me.GetExcelData(strDataFile1, "A5..E103", 5, "FloorPanels")
+            dtFloorPanels = Me.GetExcelData(strDataFile, "A5..E103", 5, "FloorPanels")
         Catch ex As Exception
             MsgBox(ex.Message, MsgBoxStyle.Critical)
             Return dtFloorPanels
@@ -813,30 +813,30 @@ Public Class clsDatabase
         Dim Rows() As DataRow
         Dim strID As String
         Dim strPrice As String = ""
-        Dim strProductPrice As String
+        Dim strProduct As String
         Dim strSeries As String
         Dim strDepth As String
         Dim blnResult As Boolean = False
-        Dim blnUpdate As Boolean = False
+        Dim blnAddMode As Boolean = False
         Dim sSubFloorID As String
         Dim sThickID As String
         Dim strCriteria As String
         Dim strSubfloorPrice As String
 
         Try
-            strProductPrice = Trim(dataRow.Item(1))
+            strProduct = Trim(dataRow.Item(1))
             strID = Trim(dataRow.Item(0))
             ' The header row, whose first cell is ID, and rows without an ID are skipped.
             If strID = "ID" Or strID = "" Then Return False
             ' A product row is recognised by " TJI " and a double quote after the first character,
             ' as in 11 7/8" TJI 210. Any other non-empty name is treated as a floor panel.
-            If strProductPrice.IndexOf(" TJI ") > 0 And strProductPrice.IndexOf("""") > 0 Then
+            If strProduct.IndexOf(" TJI ") > 0 And strProduct.IndexOf("""") > 0 Then
                 'PROCESS ROW AS PRODUCT LISTING
                 If IsDBNull(dataRow.Item(2)) Then Return False
                 strID = dataRow.Item(0)
-                strProductPrice = dataRow.Item(1)
+                strProduct = dataRow.Item(1)
                 strPrice = dataRow.Item(2)
-                Me.GetProductSeriesValues(strProductPrice, strSeries, strDepth)
+                Me.GetProductSeriesValues(strProduct, strSeries, strDepth)
 
                 If Len(strPrice) = 0 Or Len(strID) = 0 Then
                     Return False
@@ -845,22 +845,22 @@ Public Class clsDatabase
                 ' Only products already present under the exact same name are updated. The
                 ' untrimmed spreadsheet text is matched, and no product is ever added from the
                 ' sheet.
-                Rows = dsProductMaster.Tables(1).Select("ProductName = '" & Replace(strProductPrice, "'", "''") & "'")
+                Rows = dsProductMaster.Tables(1).Select("ProductName = '" & Replace(strProduct, "'", "''") & "'")
 
                 If Rows.Length = 0 Then
                     Return False
                 End If
-                blnUpdate = False
-                ' blnUpdate False selects edit mode, so the price is written onto the existing
+                blnAddMode = False
+                ' blnAddMode False selects edit mode, so the price is written onto the existing
                 ' record, found by the ID of the product matched above.
-                blnResult = Me.SaveProductMaster_FromExcelFile(Rows(0)("ID"), strProductPrice, strSeries, strDepth, strPrice, mstrPath, blnUpdate)
+                blnResult = Me.SaveProductMaster_FromExcelFile(Rows(0)("ID"), strProduct, strSeries, strDepth, strPrice, mstrPath, blnAddMode)
 
-            ElseIf strProductPrice.Length > 0 Then
+            ElseIf strProduct.Length > 0 Then
                 'PROCESS ROW AS FLOORPANEL
                 If IsDBNull(dataRow.Item(3)) Then Return False
 
                 sSubFloorID = dataRow.Item(0)
-                strProductPrice = dataRow.Item(1)
+                strProduct = dataRow.Item(1)
                 sThickID = dataRow.Item(2)
 
                 strSubfloorPrice = dataRow.Item(4)
@@ -870,7 +870,7 @@ Public Class clsDatabase
                 ' From here strPrice holds the sheathing reference ID and strDepth the thickness
                 ' reference ID, not a price or a depth. An empty result matches no Sheathing row,
                 ' so the spreadsheet row is skipped.
-                strPrice = Me.GetMasterReferenceIDNumber(dsReferenceList, "Sheathing", strProductPrice)
+                strPrice = Me.GetMasterReferenceIDNumber(dsReferenceList, "Sheathing", strProduct)
                 strDepth = Me.GetMasterReferenceIDNumber(dsReferenceList, "Thickness", sThickID)
 
 
@@ -881,10 +881,10 @@ Public Class clsDatabase
                     Return False
                 End If
 
-                blnUpdate = False
+                blnAddMode = False
                 ' The Sheathing record matched above is written by its own ID, whatever the
                 ' spreadsheet's ROW_ID.
-                blnResult = Me.SaveSheathing_FromExcelFile(strPrice, Rows(0)("ID"), strDepth, strSubfloorPrice, mstrPath, blnUpdate)
+                blnResult = Me.SaveSheathing_FromExcelFile(strPrice, Rows(0)("ID"), strDepth, strSubfloorPrice, mstrPath, blnAddMode)
 
             End If
             Return blnResult
@@ -895,15 +895,15 @@ Public Class clsDatabase
 
     End Function
 
-    Private Function GetMasterReferenceIDNumber(ByVal ds1 As DataSet, ByVal strReferenceType As String, ByVal strValue As String) As String
+    Private Function GetMasterReferenceIDNumber(ByVal dsReferenceList As DataSet, ByVal strReferenceType As String, ByVal strValue As String) As String
         Dim sRow() As DataRow
         Dim strCriteria As String
         Dim strID As String = ""
 
 
-        If ds1.Tables.Count > 0 Then
+        If dsReferenceList.Tables.Count > 0 Then
             strCriteria = "Reference = '" & strReferenceType & "' AND Value = '" & Replace(strValue, "'", "''") & "'"
-            sRow = ds1.Tables(1).Select(strCriteria)
+            sRow = dsReferenceList.Tables(1).Select(strCriteria)
 
             If sRow.Length > 0 Then
                 strID = sRow(0).Item("ID")
