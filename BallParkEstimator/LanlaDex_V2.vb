@@ -68,11 +68,8 @@ Public Class clsValidate
     End Function
 
     Public Function CheckNumericDecimal(ByVal Ascval As Char, ByVal ctlText As TextBox) As Boolean
-        Dim txtCheck As TextBox
-        txtCheck = ctlText
-
         If CStr(Ascval) = "." Then
-            If txtCheck.Text.IndexOf(Ascval) > -1 Then
+            If ctlText.Text.IndexOf(Ascval) > -1 Then
                 Return False
             End If
         End If
@@ -91,8 +88,7 @@ Public Class XMLReaderUtil
     Public Shared Function GetReferenceXMLReaderFromResource() As XmlReader
         Dim RefBytes() As Byte
         Dim refMemoryStream As MemoryStream
-        Dim strTemplateXML As String = My.Resources.ReferenceList
-        RefBytes = System.Text.Encoding.ASCII.GetBytes(strTemplateXML)
+        RefBytes = System.Text.Encoding.ASCII.GetBytes(My.Resources.ReferenceList)
 
         refMemoryStream = New MemoryStream(RefBytes)
         GetReferenceXMLReaderFromResource = XmlReader.Create(refMemoryStream)

@@ -40,9 +40,7 @@ Public Class clsBallParkEstimator
 
         Try
             With Me
-                Dim dblConvFactor As Double = vDblConversionFactor
-                Dim dblLFPrice As Double = vdblLFPrice
-                Dim dblTmpPrice As Double = dblLFPrice * dblConvFactor
+                Dim dblTmpPrice As Double = vdblLFPrice * vDblConversionFactor
                 ' VB "/" is floating division, so a waste factor of 10 gives 1.10, not 1. Example:
                 ' 2.50 x 0.75 = 1.875, plus 0.80 x 1.10 = 0.88, gives 2.755.
                 dblTmpPrice += (vdblSubFloorPrice * (1 + (vintWasteFactor / 100)))
@@ -740,9 +738,8 @@ Public Class clsBallParkEstimator
         strThickness = ""
         objStdCost = ds1.Tables(0)
 
-        Dim strResource As String = My.Resources.ProductSpanLengthCheck
         ' ASCII encoding turns any non-ASCII character in the resource into "?".
-        resDataElement = System.Text.Encoding.ASCII.GetBytes(strResource)
+        resDataElement = System.Text.Encoding.ASCII.GetBytes(My.Resources.ProductSpanLengthCheck)
         resString = New System.IO.MemoryStream(resDataElement)
         ProductSpanLengthReader = Xml.XmlReader.Create(resString)
         strSchemaFile = "ProductSpanLengthCheck.xsd"

@@ -580,9 +580,7 @@ Public Class clsDatabase
         Dim oRow As DataRow
         Dim I As Integer
 
-        Dim strDataMaster As String = filename
-
-        oWB = oXL.Workbooks.Open(strDataMaster)
+        oWB = oXL.Workbooks.Open(filename)
         oSheet = oWB.Worksheets(tablename)
 
         oRng = oSheet.Range(strRange)
@@ -639,9 +637,7 @@ Public Class clsDatabase
         Dim rowCtr As Integer
         Dim I As Integer
 
-        Dim strDataMaster As String = filename
-
-        oWB = oXL.Workbooks.Open(strDataMaster)
+        oWB = oXL.Workbooks.Open(filename)
         oSheet = oWB.Worksheets(tablename)
         oRng = oSheet.Range(strRange)
         rowCtr = oRng.Count / intColumns
