@@ -2,7 +2,7 @@ Imports System.Data.OleDb
 Module ModCommon
     Public mainFormX As frmMain
     Public mstrPath As String = Application.StartupPath & "\"
-    Public tempControlX As Control
+    Public tempControl As Control
     Public Sub FrmLocation(ByVal objFrm As Form, ByVal intX As Integer, ByVal intY As Integer, ByVal blnAlign As Boolean)
         If blnAlign Then
             ' At 1024x768, True gives 1020x688 at (0,50). False gives 768x576 at (102,77).
@@ -55,7 +55,7 @@ Module ModCommon
     ''' Returns True even when no row matches the ID. After an exception it returns False, the
     ''' Boolean default.
     ''' </summary>
-    Public Function aCheckBlankEntries(ByVal intErrorID As Int32) As Boolean
+    Public Function CheckBlankEntries(ByVal intErrorID As Int32) As Boolean
         Dim ds As New DataSet
         Dim clsEncrypt As New Encryption.clsEncryption
         Try
@@ -90,7 +90,7 @@ Module ModCommon
     ''' Lists only estimate rows whose first column names a known product, using the first match.
     ''' The control must be a ComboBox or the cast fails.
     ''' </summary>
-    Public Function FillProductComboX(ByVal intHide As Integer, ByVal intShow As Integer, ByVal vstrFilename As String, ByVal objCtr As Control, ByVal vstrCriteria As String, ByVal dtEstimator As DataTable)
+    Public Function FillProductCombo(ByVal intHide As Integer, ByVal intShow As Integer, ByVal vstrFilename As String, ByVal objCtr As Control, ByVal vstrCriteria As String, ByVal dtEstimator As DataTable)
         Dim varReturn As Object
         Dim ds As New DataSet
         Dim clsEncrypt As New Encryption.clsEncryption

@@ -609,7 +609,7 @@ ByVal thickness As String) As Integer
 
                         Dim objBallPark As BallParkEstimator.clsBallParkEstimator = New BallParkEstimator.clsBallParkEstimator
 
-                        ModCommon.FillProductComboX(0, 3, mstrPath & "ProductMaster.xml", cboDepth, "", dtEstimator)
+                        ModCommon.FillProductCombo(0, 3, mstrPath & "ProductMaster.xml", cboDepth, "", dtEstimator)
 
                         objBallPark.FillCombo(1, 2, mstrPath & "ReferenceList.xml", cboSpacing, "Reference='Spacing'", True, BallParkEstimator.XMLReaderUtil.GetReferenceXMLReaderFromResource)
 
@@ -683,7 +683,7 @@ ByVal thickness As String) As Integer
                         dgPPlus2.Refresh()
 
                         Dim objBallPark As BallParkEstimator.clsBallParkEstimator = New BallParkEstimator.clsBallParkEstimator
-                        ModCommon.FillProductComboX(0, 3, mstrPath & "ProductMaster.xml", cboSubDepth, "", dtEstimator)
+                        ModCommon.FillProductCombo(0, 3, mstrPath & "ProductMaster.xml", cboSubDepth, "", dtEstimator)
 
                         objBallPark.FillCombo(1, 2, mstrPath & "ReferenceList.xml", cboSubSpacing, "Reference='Spacing'", True, BallParkEstimator.XMLReaderUtil.GetReferenceXMLReaderFromResource)
 
