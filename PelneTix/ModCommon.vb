@@ -78,7 +78,7 @@ Module ModCommon
             Return True
 
         Catch ex As Exception
-            MsgBox(strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle.ToString)
+            MsgBox(strAppErrorMsg & ex.Message, MsgBoxStyle.Information, initConstant.strMessageTitle)
             clsEncrypt.Encrypt(mstrPath & "ErrorFile.xml")
             clsEncrypt.Encrypt(mstrPath & "ErrorFile.xsd")
             ds = Nothing
