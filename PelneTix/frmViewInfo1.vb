@@ -50,7 +50,7 @@ Public Class frmViewInfo1
 
     Dim CloseButtonClicked As Boolean = False
 
-    Private Sub Button_Exit1_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_Exit1.Click
+    Private Sub Button_Exit_Click(ByVal sender As Object, ByVal e As System.EventArgs) Handles Button_Exit.Click
         CloseButtonClicked = True
         Me.Close()
     End Sub
