@@ -557,7 +557,7 @@ Public Class FloorSystemSubstitution
     Private _prorating As String = ""
     Private _sqftprice As String = ""
     Private _floorsubperf34() As SubstitutionPerformance34
-    Private _floosubperf78() As SubstitutionPerformance78
+    Private _floorsubperf78() As SubstitutionPerformance78
 
 
     Public Class SubstitutionPerformance34
@@ -701,10 +701,10 @@ Public Class FloorSystemSubstitution
 
     Public Property FloorSubstitutionPerformance78() As SubstitutionPerformance78()
         Get
-            Return _floosubperf78
+            Return _floorsubperf78
         End Get
         Set(ByVal Value As SubstitutionPerformance78())
-            _floosubperf78 = Value
+            _floorsubperf78 = Value
         End Set
     End Property
 
