@@ -120,7 +120,6 @@ Public Class JaltedexReportViewer
                 Try
                     pdfExport.Export(ReportViewer.Document, documentPath)
 
-                    Dim prevpdf As New Process
                     Process.Start(Application.StartupPath & "\Reports\JaltedexEstimation.pdf")
                 Catch ex As Exception
                     MessageBox.Show(ex.Message, "Email Estimation", MessageBoxButtons.OK, MessageBoxIcon.Error)

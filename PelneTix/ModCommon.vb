@@ -91,10 +91,8 @@ Module ModCommon
     ''' The control must be a ComboBox or the cast fails.
     ''' </summary>
     Public Function FillProductCombo(ByVal intHide As Integer, ByVal intShow As Integer, ByVal vstrFilename As String, ByVal objCtr As Control, ByVal vstrCriteria As String, ByVal dtEstimator As DataTable)
-        Dim varReturn As Object
         Dim ds As New DataSet
         Dim clsEncrypt As New Encryption.clsEncryption
-        Dim al As New ArrayList
         Dim i, ID As Integer
         Dim val, Name, FirstVal As String
         Dim drNewRow() As DataRow
