@@ -276,60 +276,60 @@ Public Class EstimatorReport2
         dgEstimatorTableStyle.BackColor = System.Drawing.Color.White
         dgEstimatorTableStyle.AlternatingBackColor = System.Drawing.Color.FromArgb(CType(230, Byte), CType(230, Byte), CType(230, Byte))
 
-        Dim PD1 As New DataGridTextBoxColumn
+        Dim product As New DataGridTextBoxColumn
         ' Each MappingName must match a column of the EstimatorGridItem table. Columns pair up as
         ' rating then cost for each spacing (R12/C12, R16/C16, R19/C19, R24/C24), in the same
         ' left-to-right order as the caption segments.
-        PD1.MappingName = "Product"
-        PD1.Width = 108
-        dgEstimatorTableStyle.GridColumnStyles.Add(PD1)
-        Dim HDRT As New DataGridTextBoxColumn
-        HDRT.MappingName = "R12"
-        HDRT.Width = 90
-        HDRT.HeaderText = "VELMENEX Pro™ Rating"
-        HDRT.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(HDRT)
-        Dim RD1 As New DataGridTextBoxColumn
-        RD1.MappingName = "C12"
-        RD1.Width = 77
-        RD1.HeaderText = "Cost/Sq. ft"
-        RD1.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(RD1)
+        product.MappingName = "Product"
+        product.Width = 108
+        dgEstimatorTableStyle.GridColumnStyles.Add(product)
+        Dim rating12 As New DataGridTextBoxColumn
+        rating12.MappingName = "R12"
+        rating12.Width = 90
+        rating12.HeaderText = "VELMENEX Pro™ Rating"
+        rating12.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(rating12)
+        Dim cost12 As New DataGridTextBoxColumn
+        cost12.MappingName = "C12"
+        cost12.Width = 77
+        cost12.HeaderText = "Cost/Sq. ft"
+        cost12.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(cost12)
 
-        Dim HDRT2 As New DataGridTextBoxColumn
-        HDRT2.MappingName = "R16"
-        HDRT2.Width = 90
-        HDRT2.HeaderText = "VELMENEX Pro™ Rating"
-        HDRT2.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(HDRT2)
-        Dim RD2 As New DataGridTextBoxColumn
-        RD2.MappingName = "C16"
-        RD2.HeaderText = "Cost/Sq. ft"
-        RD2.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(RD2)
-        Dim HDRT3 As New DataGridTextBoxColumn
-        HDRT3.MappingName = "R19"
-        HDRT3.Width = 90
-        HDRT3.HeaderText = "VELMENEX Pro™ Rating"
-        HDRT3.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(HDRT3)
-        Dim RD3 As New DataGridTextBoxColumn
-        RD3.MappingName = "C19"
-        RD3.HeaderText = "Cost/Sq. ft"
-        RD3.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(RD3)
-        Dim HDRT4 As New DataGridTextBoxColumn
-        HDRT4.MappingName = "R24"
-        HDRT4.Width = 90
-        HDRT4.HeaderText = "VELMENEX Pro™ Rating"
-        HDRT4.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(HDRT4)
-        Dim RD4 As New DataGridTextBoxColumn
-        RD4.MappingName = "C24"
-        RD4.Width = 73
-        RD4.HeaderText = "Cost/Sq. ft"
-        RD4.Alignment = HorizontalAlignment.Center
-        dgEstimatorTableStyle.GridColumnStyles.Add(RD4)
+        Dim rating16 As New DataGridTextBoxColumn
+        rating16.MappingName = "R16"
+        rating16.Width = 90
+        rating16.HeaderText = "VELMENEX Pro™ Rating"
+        rating16.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(rating16)
+        Dim cost16 As New DataGridTextBoxColumn
+        cost16.MappingName = "C16"
+        cost16.HeaderText = "Cost/Sq. ft"
+        cost16.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(cost16)
+        Dim rating19 As New DataGridTextBoxColumn
+        rating19.MappingName = "R19"
+        rating19.Width = 90
+        rating19.HeaderText = "VELMENEX Pro™ Rating"
+        rating19.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(rating19)
+        Dim cost19 As New DataGridTextBoxColumn
+        cost19.MappingName = "C19"
+        cost19.HeaderText = "Cost/Sq. ft"
+        cost19.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(cost19)
+        Dim rating24 As New DataGridTextBoxColumn
+        rating24.MappingName = "R24"
+        rating24.Width = 90
+        rating24.HeaderText = "VELMENEX Pro™ Rating"
+        rating24.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(rating24)
+        Dim cost24 As New DataGridTextBoxColumn
+        cost24.MappingName = "C24"
+        cost24.Width = 73
+        cost24.HeaderText = "Cost/Sq. ft"
+        cost24.Alignment = HorizontalAlignment.Center
+        dgEstimatorTableStyle.GridColumnStyles.Add(cost24)
 
         dgEstimatorTableStyle.RowHeadersVisible = False
         dgEstimator.TableStyles.Add(dgEstimatorTableStyle)
