@@ -163,7 +163,7 @@ ByVal thickness As String) As Integer
     ''' dgSpan, copies the rows to dtEstimator and returns Nothing. It also returns Nothing after a
     ''' missing-input message or a caught exception.
     ''' </summary>
-    Public Function aFillGridEstimator(ByVal strIsPerformancePlusInfo As String) As DataTable
+    Public Function FillGridEstimator(ByVal strIsPerformancePlusInfo As String) As DataTable
         Dim objBallPark As BallParkEstimator.clsBallParkEstimator = New BallParkEstimator.clsBallParkEstimator
         ' Only indexes 0 to 10 are filled below, so args1(11) stays Nothing, and args2(6)
         ' likewise.
@@ -552,7 +552,7 @@ ByVal thickness As String) As Integer
 
                         Me.Cursor = Cursors.WaitCursor
 
-                        aFillGridEstimator("ESTIMATOR")
+                        FillGridEstimator("ESTIMATOR")
 
                         Me.Cursor = Cursors.Default
 
@@ -594,8 +594,8 @@ ByVal thickness As String) As Integer
                             'When the Comparision tab is clicked after clicking on
                             'Performance Plus set the values of 3/4 and 7/8 = Nothing
                             ClearProPerformanceTables(False)
-                            dtProPerformance34 = aFillGridEstimator("SUBSTITUTION1")
-                            dtProPerformance78 = aFillGridEstimator("SUBSTITUTION2")
+                            dtProPerformance34 = FillGridEstimator("SUBSTITUTION1")
+                            dtProPerformance78 = FillGridEstimator("SUBSTITUTION2")
                             dtProPerformanceST34 = CreateSubstitutionDataset(dtProPerformance34, "3/4")
                             dtProPerformanceST78 = CreateSubstitutionDataset(dtProPerformance78, "7/8")
                             ' A failed fetch (Nothing) is tried again the next time a tab opens.
@@ -655,8 +655,8 @@ ByVal thickness As String) As Integer
                             'When the Substitution tab is clicked after clicking on
                             '"Comparison" tab  set the the Rating and Price Textbox for 3/4 and 7/8 = Nothing
                             ClearProPerformanceTables(True)
-                            dtProPerformance34 = aFillGridEstimator("SUBSTITUTION1")
-                            dtProPerformance78 = aFillGridEstimator("SUBSTITUTION2")
+                            dtProPerformance34 = FillGridEstimator("SUBSTITUTION1")
+                            dtProPerformance78 = FillGridEstimator("SUBSTITUTION2")
                             dtProPerformanceST34 = CreateSubstitutionDataset(dtProPerformance34, "3/4")
                             dtProPerformanceST78 = CreateSubstitutionDataset(dtProPerformance78, "7/8")
                             ' A failed fetch (Nothing) is tried again the next time a tab opens.

@@ -57,7 +57,7 @@ Partial Public Class frmBallPark
 
     ''' <summary>
     ''' One row per product and spacing with a rating, from a SUBSTITUTION run of
-    ''' aFillGridEstimator, in the columns the print code reads. The cost is a Decimal so the
+    ''' FillGridEstimator, in the columns the print code reads. The cost is a Decimal so the
     ''' rows sort by price. Nothing in gives Nothing out.
     ''' </summary>
     Private Function CreateSubstitutionDataset(ByVal dtTable As DataTable, ByVal strThickness As String) As DataTable
